@@ -43,6 +43,15 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://www.google-analytics.com/collect")>  _
+        Public ReadOnly Property UACollectUrl() As String
+            Get
+                Return CType(Me("UACollectUrl"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

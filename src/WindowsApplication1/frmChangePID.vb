@@ -169,17 +169,15 @@ Public Class frmChangePID
         End If
         If GAnalyticsCheck() Then prjUA = registerUA("ChangePID.ChangePID")
 
-        Dim arrFILENAME As String() 'variable to store the output of the PCF path|file name split function
         Dim pcfFileName As String   'filename of the PCF without the path
         frmReport.lstReport.Items.Add("CHANGE Project " & txtPCF.Text & " PID Number from " & txtOldPID.Text & " to " & txtNewPID.Text)
         frmReport.lstReport.Items.Add("")
         lblStatus.Text = "Status: Renaming the PCF File"
         Application.DoEvents()
         'Rename the PCF file amd get the NEW PCF file
-        arrFILENAME = Split(txtNewPCFName.Text, "\")
         ' RenameFile takes a bare name, so the PCF stays in its current folder. The reads below
         ' open txtNewPCFName as a full path, so that path must name the same folder.
-        pcfFileName = arrFILENAME(UBound(arrFILENAME))
+        pcfFileName = IO.Path.GetFileName(txtNewPCFName.Text)
         Try
 
             My.Computer.FileSystem.RenameFile(txtPCF.Text, pcfFileName)
@@ -316,13 +314,11 @@ GrabbedProjRoot:
         'Rename the folder with the new PID number
         lblStatus.Text = "Status: Renaming the PID Folder"
         Application.DoEvents()
-        Dim arrFolderName As String() 'assume multiple folders are listed
-        arrFolderName = Split(txtNewFolderName.Text, "\")
         Try
 
             ' RenameDirectory also takes a bare name. Only the last segment of the new folder name
             ' is used, and the parent folder is unchanged.
-            My.Computer.FileSystem.RenameDirectory(txtFolderName.Text, arrFolderName(UBound(arrFolderName)))
+            My.Computer.FileSystem.RenameDirectory(txtFolderName.Text, IO.Path.GetFileName(txtNewFolderName.Text))
             frmReport.lstReport.Items.Add("Project PID Folder renamed from : " & txtFolderName.Text)
             frmReport.lstReport.Items.Add("     to : " & txtNewFolderName.Text)
         Catch ex As Exception
@@ -339,11 +335,9 @@ GrabbedProjRoot:
             ' names are never renamed.
             nPosition = InStr(strFiles, txtOldPID.Text)
             If nPosition > 0 Then
-                Dim arrPathName As String()
                 Dim strOriginalFile As String
                 Dim strNewFilePath As String
-                arrPathName = Split(strFiles, "\")
-                strOriginalFile = arrPathName(UBound(arrPathName))
+                strOriginalFile = IO.Path.GetFileName(strFiles)
                 strNewFilePath = Replace(strOriginalFile, txtOldPID.Text, txtNewPID.Text)
 
                 Try

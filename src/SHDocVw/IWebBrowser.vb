@@ -1,0 +1,4 @@
+Namespace SHDocVw
+Public Interface IWebBrowser
+End Interface
+End Namespace
