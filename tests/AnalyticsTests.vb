@@ -27,6 +27,8 @@ Public Class AnalyticsTests
                                                  End Try
                                              End Sub) With {.IsBackground = True}
         thrListen.Start()
+        Init()
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\NORVERIO\CADD\Analytics", False)
         Environment.SetEnvironmentVariable("USERDNSDOMAIN", "INTRANET.EXAMPLE")
         My.MySettings.Default("UACollectUrl") = strUrl
         Try

@@ -20,11 +20,8 @@ Public Class ChangePIDTests
         IO.File.WriteAllLines(IO.Path.Combine(strDesign, "a_12345.dgn"), {IO.Path.Combine(strDesign, "ref_12345.dgn")})
         IO.File.WriteAllText(IO.Path.Combine(strDesign, "ref_12345.dgn"), "")
 
-        Dim dlg As New cDialogs(cDialogs.Pick(strPCF, "Open"))
-        frm.btnPCF.PerformClick()
-        frm.txtNewPID.Focus()
-        frm.txtNewPID.Text = "67890"
-        frm.btnChangePID.Focus()
+        PickPCF(frm, strPCF)
+        KeyNewPID(frm, "67890")
         Return frm
     End Function
 
@@ -84,10 +81,12 @@ Public Class ChangePIDTests
             IO.File.WriteAllText(IO.Path.Combine(strDir, "pcf", "67890.pcf"), "")
             My.Forms.frmReport.lstReport.Items.Clear()
             Dim strSaved As String = IO.Path.Combine(strDir, "report.txt")
-            Dim dlg As New cDialogs(cDialogs.Press("OK"), cDialogs.Press("OK"), Sub(frmReport)
-                                                                                         cDialogs.Press("Save Report")(frmReport)
-                                                                                         frmReport.Close()
-                                                                                     End Sub, cDialogs.Pick(strSaved, "Save"))
+            ' The report saves, answering the Save dialog, then closes.
+            Dim objSaveReport As Action(Of Form) = Sub(frmReport)
+                                                       cDialogs.Press("Save Report")(frmReport)
+                                                       frmReport.Close()
+                                                   End Sub
+            Dim dlg As New cDialogs(cDialogs.Press("OK"), cDialogs.Press("OK"), objSaveReport, cDialogs.Pick(strSaved, "Save"))
             frm.btnChangePID.PerformClick()
             Assert.True(dlg.Done)
             Assert.StartsWith("ERROR. Unable to proceed. The PCF File Not Renamed: ", dlg.Texts(1))

@@ -34,6 +34,20 @@ Friend Module Fixture
         Return strFile
     End Function
 
+    ' Picks strPCF through the PCF button's dialog.
+    Friend Sub PickPCF(ByVal frm As frmChangePID, ByVal strPCF As String)
+        Dim dlg As New cDialogs(cDialogs.Pick(strPCF, "Open"))
+        frm.btnPCF.PerformClick()
+        Assert.True(dlg.Done)
+    End Sub
+
+    ' Keys the new PID, then leaves the field as a user does.
+    Friend Sub KeyNewPID(ByVal frm As frmChangePID, ByVal strPID As String)
+        frm.txtNewPID.Focus()
+        frm.txtNewPID.Text = strPID
+        frm.btnChangePID.Focus()
+    End Sub
+
     ' Shows a main window, as the program's start does.
     Friend Function Open() As frmChangePID
         Init()

@@ -5,20 +5,6 @@ Namespace WindowsApplication1
 ''' </summary>
 Public Class FormTests
 
-    ' Picks strPCF through the PCF button's dialog.
-    Private Sub PickPCF(ByVal frm As frmChangePID, ByVal strPCF As String)
-        Dim dlg As New cDialogs(cDialogs.Pick(strPCF, "Open"))
-        frm.btnPCF.PerformClick()
-        Assert.True(dlg.Done)
-    End Sub
-
-    ' Keys the new PID, then leaves the field as a user does.
-    Private Sub KeyNewPID(ByVal frm As frmChangePID, ByVal strPID As String)
-        frm.txtNewPID.Focus()
-        frm.txtNewPID.Text = strPID
-        frm.btnChangePID.Focus()
-    End Sub
-
     <Fact>
     Public Sub SelectPCFFillsTheFieldsFromIt()
         Using frm As frmChangePID = Open()

@@ -1,0 +1,5 @@
+Namespace MicroStationDGN
+Public Interface Application
+    Inherits _Application
+End Interface
+End Namespace

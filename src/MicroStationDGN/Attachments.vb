@@ -1,0 +1,5 @@
+Namespace MicroStationDGN
+Public Interface Attachments
+    Inherits IEnumerable
+End Interface
+End Namespace

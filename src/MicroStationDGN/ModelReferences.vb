@@ -1,0 +1,5 @@
+Namespace MicroStationDGN
+Public Interface ModelReferences
+    Inherits IEnumerable
+End Interface
+End Namespace
