@@ -44,6 +44,21 @@ Public Class AnalyticsTests
             Dim keyAnalytics = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\NORVERIO\CADD\Analytics")
             Assert.Equal("True", keyAnalytics.GetValue("boolOptIn"))
 
+            ' Elsewhere the user is asked first; a Yes is stored and the same hits are posted.
+            Init()
+            Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\NORVERIO\CADD\Analytics", False)
+            Environment.SetEnvironmentVariable("USERDNSDOMAIN", Nothing)
+            Dim dlg As New cDialogs(cDialogs.Press("Yes"))
+            Using frm As New frmChangePID
+                frm.Show()
+                Assert.True(dlg.Done)
+            End Using
+            SyncLock lstHits
+                Assert.Equal(4, lstHits.Count)
+            End SyncLock
+            keyAnalytics = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\NORVERIO\CADD\Analytics")
+            Assert.Equal("True", keyAnalytics.GetValue("boolOptIn"))
+
             objListener.Stop()
             Assert.False(registerUA("ChangePID.Open").browser.isOk)
         Finally

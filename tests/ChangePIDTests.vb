@@ -7,11 +7,11 @@ Public Class ChangePIDTests
     Private strPCF As String
 
     ' A project 12345 as the PCF names it, with a design file that attaches another by its path.
-    Private Function OpenProject() As frmChangePID
+    Private Function OpenProject(Optional ByVal strPCFFolder As String = "pcf") As frmChangePID
         Dim frm As frmChangePID = Open()
         strDir = NewFolder()
-        strPCF = IO.Path.Combine(strDir, "pcf", "12345.pcf")
-        IO.Directory.CreateDirectory(IO.Path.Combine(strDir, "pcf"))
+        strPCF = IO.Path.Combine(strDir, strPCFFolder, "12345.pcf")
+        IO.Directory.CreateDirectory(IO.Path.Combine(strDir, strPCFFolder))
         IO.File.WriteAllLines(strPCF, {"_USTN_PROJECTDESCR = 12345 Main Street", "NORVERIO_PID = 12345", _
             "NORVERIO_PROJECTDATA = " & strDir & "/", "_USTN_PROJECTDATA = $(NORVERIO_PROJECTDATA)12345/Design/", _
             "NORVERIO_PROJECTROOT = " & strDir & "/12345/"})
@@ -55,6 +55,32 @@ Public Class ChangePIDTests
             Assert.Contains("References Updated : " & IO.Path.Combine(strDesign, "a_67890.dgn"), arrReport)
             Assert.Equal("Process Complete", arrReport.Last())
             Assert.Equal("Status: Process Complete", frm.lblStatus.Text)
+        End Using
+    End Sub
+
+    ' A PCF in the project folder is rewritten where it was renamed, before the folder is.
+    <Fact>
+    Public Sub ChangePIDRewritesAPCFInTheProjectFolder()
+        Using frm As frmChangePID = OpenProject("12345")
+            Dim dlg As New cDialogs(cDialogs.Press("OK"), Sub(frmReport) frmReport.Close())
+            frm.btnChangePID.PerformClick()
+            Assert.True(dlg.Done)
+            Assert.Equal("NORVERIO_PID = 67890", IO.File.ReadAllLines(IO.Path.Combine(strDir, "67890", "67890.pcf"))(1))
+            Assert.Equal("Status: Process Complete", frm.lblStatus.Text)
+        End Using
+    End Sub
+
+    ' A MicroStation that registers after the first 5 seconds is waited for.
+    <Fact>
+    Public Sub ChangePIDWaitsForASlowMicroStation()
+        Using frm As frmChangePID = OpenProject()
+            strPathMS4 = IO.Path.Combine(strDir, "ustation.exe")
+            IO.File.WriteAllText(strPathMS4, "#!/bin/sh" & vbLf & "sleep 7" & vbLf & "exec stubs/MicroStation/ustation.exe" & vbLf)
+            Process.Start("chmod", "+x " & strPathMS4).WaitForExit()
+            Dim dlg As New cDialogs(cDialogs.Press("OK"), Sub(frmReport) frmReport.Close())
+            frm.btnChangePID.PerformClick()
+            Assert.True(dlg.Done)
+            Assert.Contains("References Updated : " & IO.Path.Combine(strDir, "67890", "Design", "a_67890.dgn"), ReportLines())
         End Using
     End Sub
 

@@ -2,7 +2,8 @@
 Namespace WindowsApplication1
 ''' <summary>
 ''' Runs the tests as the README's start command runs the program: from the repository root, with
-''' a copy of the stand-in registry, and with nothing left of an earlier run in the globals.
+''' a copy of the stand-in registry, and with nothing left of an earlier run in the globals. The user
+''' has declined analytics today, so the program neither asks nor posts.
 ''' </summary>
 Friend Module Fixture
     Friend strRoot As String
@@ -18,6 +19,9 @@ Friend Module Fixture
         binNORVERIO_PROJECTDATA = False
         binMicroStationSS4 = False
         strPathMS4 = Nothing
+        BoolOptIn = False
+        WriteReg("Software\NORVERIO\CADD\Analytics", "boolOptIn", "False")
+        WriteReg("Software\NORVERIO\CADD\Analytics", "TimeStamp", Now())
     End Sub
 
     Friend Function NewFolder() As String

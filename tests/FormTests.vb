@@ -16,6 +16,7 @@ Public Class FormTests
             Assert.False(frm.txtOldPID.Enabled)
 
             PickPCF(frm, NewPCF("12345.pcf", "_USTN_PROJECTDATA = /projects/12345/Design/"))
+            Assert.Equal("\projects\12345", frm.txtFolderName.Text)
             Assert.Equal("", frm.txtOldPID.Text)
             Assert.True(frm.txtOldPID.Enabled)
         End Using
@@ -72,6 +73,15 @@ Public Class FormTests
             frm.chkDescription.Checked = True
             Assert.Equal(IO.Path.Combine(IO.Path.GetDirectoryName(strPCF), "67890.pcf"), frm.txtNewPCFName.Text)
             Assert.Equal("\projects\67890", frm.txtNewFolderName.Text)
+
+            ' A PCF name without the old PID has no description to cut.
+            PickPCF(frm, NewPCF("Main Street.pcf", "NORVERIO_PID = 12345", "_USTN_PROJECTDATA = /projects/12345/Design/"))
+            KeyNewPID(frm, "67890")
+            dlg = New cDialogs(cDialogs.Press("OK"))
+            frm.chkDescription.Checked = True
+            Assert.Equal("The old PID number must be part of the PCF file and folder names to use this function", dlg.Texts.Single())
+            Assert.False(frm.chkDescription.Checked)
+            Assert.Equal(frm.txtPCF.Text, frm.txtNewPCFName.Text)
         End Using
     End Sub
 

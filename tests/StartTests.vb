@@ -10,7 +10,7 @@ Public Class StartTests
         End Using
 
         Init()
-        Dim keyProduct = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Bentley\Installed_Products\microstation_ss4", True)
+        Dim keyProduct = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Wow6432Node\Bentley\Installed_Products\microstation_ss4", True)
         keyProduct.SetValue("DisplayProductName", "Other Product")
         Try
             Dim dlg As New cDialogs(cDialogs.Press("OK"))

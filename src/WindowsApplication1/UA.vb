@@ -47,7 +47,7 @@ Module UA
 
     Public Function WriteReg(ByVal sKey As String, ByVal strValueName As String, ByVal strValue As String) As String
 
-        My.Computer.Registry.CurrentUser.CreateSubKey(sKey)
+        My.Computer.Registry.CurrentUser.CreateSubKey(sKey).Close()
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\" & sKey, strValueName, strValue)
 
         Return ""
@@ -69,6 +69,7 @@ Module UA
         tempValue = ""
         Dim frm As frmGA = New frmGA
         frm.ShowDialog(frmChangePID)
+        frm.Dispose()
         If tempValue = "6" Then
             Return "6"
         Else
@@ -96,8 +97,7 @@ Module UA
 
 
         'True If they quickly clicked yes in the failed ga script run during startup
-        If GAnalyticsCheck = False Then
-            BoolOptIn = False
+        If BoolOptIn = True Then
             GoTo Written
         End If
 

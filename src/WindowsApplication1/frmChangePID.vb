@@ -18,6 +18,7 @@ Public Class frmChangePID
         txtNewPCFName.Text = ""
         txtNewFolderName.Text = ""
         lblStatus.Visible = False
+        binNORVERIO_PROJECTDATA = False
 
         OpenFileDialog1.InitialDirectory = "I:\"
         OpenFileDialog1.Filter = "pcf files (*.pcf)|*.pcf|All files (*.*)|*.*"
@@ -60,7 +61,6 @@ Public Class frmChangePID
                                     ProjectName = ProjectName & ProjectNameTailEnd
 
                                     txtFolderName.Text = Trim(ProjectName)
-                                    ' Nothing in this form sets this flag back to False.
                                     binNORVERIO_PROJECTDATA = True
                                 End If
                                 norverioLine = sr2.ReadLine 'read next line
@@ -123,8 +123,8 @@ Public Class frmChangePID
     End Sub
 
     ''' <summary>
-    ''' The first three steps stop the run at cmdConcluded on failure. File renames and reference
-    ''' repairs log each failure and continue.
+    ''' The first three steps, and a MicroStation that does not start, stop the run at cmdConcluded
+    ''' on failure. File renames and reference repairs log each failure and continue.
     ''' </summary>
     Private Sub btnChangePID_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChangePID.Click
         Dim prjUA As New cUAMeasure 'initialize the analytics object
@@ -176,8 +176,9 @@ Public Class frmChangePID
         Application.DoEvents()
         'Rename the PCF file amd get the NEW PCF file
         ' RenameFile takes a bare name, so the PCF stays in its current folder. The reads below
-        ' open txtNewPCFName as a full path, so that path must name the same folder.
+        ' open it there, though txtNewPCFName may name another folder.
         pcfFileName = IO.Path.GetFileName(txtNewPCFName.Text)
+        Dim strNewPCF As String = IO.Path.Combine(IO.Path.GetDirectoryName(txtPCF.Text), pcfFileName)
         Try
 
             My.Computer.FileSystem.RenameFile(txtPCF.Text, pcfFileName)
@@ -199,7 +200,7 @@ Public Class frmChangePID
             ' Each of the three passes keeps the first line that starts with its prefix. If no
             ' line matches, the variable stays Nothing, the String.Replace calls below throw, and
             ' the Catch stops the run.
-            Using sr2 As New IO.StreamReader(txtNewPCFName.Text) 'Open the text file
+            Using sr2 As New IO.StreamReader(strNewPCF) 'Open the text file
                 norverioLine = sr2.ReadLine
                 While (Not (norverioLine Is Nothing)) 'stop reading if end of file is reached
 
@@ -231,7 +232,7 @@ GrabbedStartUpPath:
             End If
 
             Dim ProjectDataPath As String ' to store the ProjectData definition path
-            Using sr2 As New IO.StreamReader(txtNewPCFName.Text) 'Open the text file
+            Using sr2 As New IO.StreamReader(strNewPCF) 'Open the text file
                 norverioLine = sr2.ReadLine
                 While (Not (norverioLine Is Nothing)) 'stop reading if end of file is reached
 
@@ -262,7 +263,7 @@ GrabbedProjData:
 
             Dim ProjectRootPath As String 'to store the ProjectRoot definition path
 
-            Using sr2 As New IO.StreamReader(txtNewPCFName.Text) 'Open the text file
+            Using sr2 As New IO.StreamReader(strNewPCF) 'Open the text file
                 norverioLine = sr2.ReadLine
                 While (Not (norverioLine Is Nothing)) 'stop reading if end of file is reached
 
@@ -292,14 +293,14 @@ GrabbedProjRoot:
                 ' There are four separate read/write rounds, and each one sees the results of the
                 ' one before. The final round replaces every remaining old PID anywhere in the
                 ' file. The file is written as ASCII, so non-ASCII characters become "?".
-                strFile = My.Computer.FileSystem.ReadAllText(txtNewPCFName.Text).Replace(StartUpPath, strStartUpNew)
-                My.Computer.FileSystem.WriteAllText(txtNewPCFName.Text, strFile, False, System.Text.Encoding.ASCII)
-                strFile = My.Computer.FileSystem.ReadAllText(txtNewPCFName.Text).Replace(ProjectDataPath, strProjDataNew)
-                My.Computer.FileSystem.WriteAllText(txtNewPCFName.Text, strFile, False, System.Text.Encoding.ASCII)
-                strFile = My.Computer.FileSystem.ReadAllText(txtNewPCFName.Text).Replace(ProjectRootPath, strProjRootNew)
-                My.Computer.FileSystem.WriteAllText(txtNewPCFName.Text, strFile, False, System.Text.Encoding.ASCII)
-                strFile = My.Computer.FileSystem.ReadAllText(txtNewPCFName.Text).Replace(txtOldPID.Text, txtNewPID.Text)
-                My.Computer.FileSystem.WriteAllText(txtNewPCFName.Text, strFile, False, System.Text.Encoding.ASCII)
+                strFile = My.Computer.FileSystem.ReadAllText(strNewPCF).Replace(StartUpPath, strStartUpNew)
+                My.Computer.FileSystem.WriteAllText(strNewPCF, strFile, False, System.Text.Encoding.ASCII)
+                strFile = My.Computer.FileSystem.ReadAllText(strNewPCF).Replace(ProjectDataPath, strProjDataNew)
+                My.Computer.FileSystem.WriteAllText(strNewPCF, strFile, False, System.Text.Encoding.ASCII)
+                strFile = My.Computer.FileSystem.ReadAllText(strNewPCF).Replace(ProjectRootPath, strProjRootNew)
+                My.Computer.FileSystem.WriteAllText(strNewPCF, strFile, False, System.Text.Encoding.ASCII)
+                strFile = My.Computer.FileSystem.ReadAllText(strNewPCF).Replace(txtOldPID.Text, txtNewPID.Text)
+                My.Computer.FileSystem.WriteAllText(strNewPCF, strFile, False, System.Text.Encoding.ASCII)
                 frmReport.lstReport.Items.Add("PCF File Updated: " & txtNewPCFName.Text)
             Catch ex As Exception
                 frmReport.lstReport.Items.Add("ERROR. Unable to proceed. The PCF File Not Updated: " & txtNewPCFName.Text)
@@ -373,11 +374,22 @@ GrabbedProjRoot:
         lblStatus.Text = "Status: Opening MicroStation..."
         ' open uStation file as an object and reference the mdlLibrary
         Dim mstationApp2 As MicroStationDGN.ApplicationObjectConnector
-        ' GetObject with no path attaches to an instance that is already running. The launch above
-        ' has to register within the fixed 5 second wait.
+        ' GetObject with no path attaches to an instance that is already running. A launch that
+        ' has not registered within the 5 second wait is asked for again each second, for a minute.
         Dim v8app2 As MicroStationDGN.Application
         ' retrieve the application object
-        mstationApp2 = GetObject(, "MicroStationDGN.ApplicationObjectConnector")
+        For intWait As Integer = 1 To 60
+            Try
+                mstationApp2 = GetObject(, "MicroStationDGN.ApplicationObjectConnector")
+                Exit For
+            Catch ex As Exception
+                System.Threading.Thread.Sleep(1000)
+            End Try
+        Next
+        If mstationApp2 Is Nothing Then
+            frmReport.lstReport.Items.Add("ERROR: MicroStation did not start. References NOT updated")
+            GoTo cmdConcluded
+        End If
         v8app2 = mstationApp2.Application
         v8app2.Visible = True
 
@@ -438,7 +450,7 @@ GrabbedProjRoot:
 
 
 
-' Reached on success and from each of the three stop points, so the report is always shown.
+' Reached on success and from each of the four stop points, so the report is always shown.
 cmdConcluded:
         If prjUA IsNot Nothing Then
             prjUA.postAppKill()
@@ -465,7 +477,7 @@ cmdConcluded:
 
         objRegistry = GetObject("winmgmts:{impersonationLevel=impersonate}!\\" & strComputer & "\root\default:StdRegProv")
         'if on a x86 computer change path to "SOFTWARE\Bentley\Installed_Products"
-        strRegistryPath = "SOFTWARE\Bentley\Installed_Products"
+        strRegistryPath = "SOFTWARE\Wow6432Node\Bentley\Installed_Products"
         objRegistry.EnumKey(HKLM, strRegistryPath, arrSubKeys)
 
         For Each strSubKey In arrSubKeys
@@ -619,7 +631,7 @@ lblConcluded:
     ''' <summary>
     ''' The new names keep everything before the first occurrence of the old PID and then append the
     ''' new PID. For example, "I:\Projects\12345 Main St.pcf" becomes "I:\Projects\67890.pcf". The
-    ''' old PID must appear in both paths; otherwise pos is 0 and Left throws.
+    ''' old PID must appear in both paths; otherwise the user is told and the box is cleared.
     ''' </summary>
     Private Sub chkDescription_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkDescription.CheckedChanged
         If chkDescription.Checked = True Then
@@ -633,6 +645,12 @@ lblConcluded:
             Dim pos As Integer
             Dim RemoveDescription As String
             pos = InStr(txtPCF.Text, txtOldPID.Text)
+            If pos = 0 Or InStr(txtFolderName.Text, txtOldPID.Text) = 0 Then
+                Beep()
+                MsgBox("The old PID number must be part of the PCF file and folder names to use this function")
+                chkDescription.Checked = False
+                Exit Sub
+            End If
             RemoveDescription = Microsoft.VisualBasic.Left(txtPCF.Text, pos - 1)
             RemoveDescription = RemoveDescription & txtNewPID.Text & ".pcf"
             txtNewPCFName.Text = RemoveDescription

@@ -1,11 +1,17 @@
 ' Stand-in for MicroStation's automation objects (MicroStation is a CAD system, not on these
 ' machines). A design file here is a text file whose lines each name one reference attachment by
 ' its path. It has one model, and an attachment is missing when no file is at its path.
+' GetObject finds the automation object while the program stand-in has it registered.
 Namespace MicroStationDGN
 <Runtime.InteropServices.ProgId("MicroStationDGN.ApplicationObjectConnector")> _
 Public Class cStubConnector
     Implements ApplicationObjectConnector
+    Friend Shared ReadOnly strRegistered As String = IO.Path.Combine(IO.Path.GetTempPath(), "MicroStationDGN.registered")
     Private objApplication As New cStubApplication
+
+    Public Sub New()
+        If Not IO.File.Exists(strRegistered) Then Throw New InvalidOperationException("MicroStation is not running")
+    End Sub
 
     Public ReadOnly Property Application() As Application Implements ApplicationObjectConnector.Application
         Get
@@ -42,6 +48,7 @@ Public Class cStubApplication
 
     Public Sub Quit() Implements _Application.Quit
         objActiveDesignFile = Nothing
+        IO.File.Delete(cStubConnector.strRegistered)
     End Sub
 End Class
 
