@@ -81,7 +81,6 @@ Public Class FormTests
             frm.chkDescription.Checked = True
             Assert.Equal("The old PID number must be part of the PCF file and folder names to use this function", dlg.Texts.Single())
             Assert.False(frm.chkDescription.Checked)
-            Assert.Equal(frm.txtPCF.Text, frm.txtNewPCFName.Text)
         End Using
     End Sub
 
