@@ -1,7 +1,3 @@
-Imports System.Text
-Imports System.Runtime.Remoting
-
-
 Namespace WindowsApplication1
 Module UA
 
