@@ -75,8 +75,6 @@ Module UA
     End Function
 
     Public Function GAnalyticsCheck() As Boolean
-        Dim googleUAid As New cUAMeasure
-
         'UA Bool then Setting Bool
 
 
