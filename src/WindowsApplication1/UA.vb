@@ -198,8 +198,7 @@ newVersion:
     Public Function tob64(ByRef arrData() As Byte) As String
         Dim elem
         Dim xmlDoc As MSXML2.DOMDocument60
-        Dim msxml2DOMDocumentClass As Guid = New Guid("88D96A05-F192-11D4-A65F-0040963251E5")
-        xmlDoc = CType(Activator.CreateInstance(System.Type.GetTypeFromCLSID(msxml2DOMDocumentClass)), MSXML2.DOMDocument60)
+        xmlDoc = Activator.CreateInstance(System.Type.GetTypeFromCLSID(New Guid("88D96A05-F192-11D4-A65F-0040963251E5")))
         elem = xmlDoc.createElement("b64")
         elem.DataType = "bin.base64"
         elem.nodeTypedValue = arrData
@@ -212,8 +211,7 @@ newVersion:
     Public Function decodeBase64(ByVal strData As String) As Byte()
         Dim elem
         Dim xmlDoc As MSXML2.DOMDocument60
-        Dim msxml2DOMDocumentClass As Guid = New Guid("88D96A05-F192-11D4-A65F-0040963251E5")
-        xmlDoc = CType(Activator.CreateInstance(System.Type.GetTypeFromCLSID(msxml2DOMDocumentClass)), MSXML2.DOMDocument60)
+        xmlDoc = Activator.CreateInstance(System.Type.GetTypeFromCLSID(New Guid("88D96A05-F192-11D4-A65F-0040963251E5")))
         elem = xmlDoc.createElement("b64")
         elem.DataType = "bin.base64"
         elem.Text = strData
