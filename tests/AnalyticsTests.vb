@@ -52,6 +52,7 @@ Public Class AnalyticsTests
             Using frm As New frmChangePID
                 frm.Show()
                 Assert.True(dlg.Done)
+                Assert.True(frm.Enabled)
             End Using
             SyncLock lstHits
                 Assert.Equal(4, lstHits.Count)

@@ -25,12 +25,12 @@ Public Class frmGA
     Private Sub cmbYes_Click(sender As System.Object, e As System.EventArgs) Handles cmbYes.Click
         ' Yes stores "6"; the FormClosed handler keeps only this value.
         UA.tempValue = "6"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub cmbNo_Click(sender As System.Object, e As System.EventArgs) Handles cmbNo.Click
         UA.tempValue = "7"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     ''' <summary>
